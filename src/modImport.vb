@@ -18,9 +18,10 @@ Module modImport
     Public Declare Sub OutputDebugString Lib "kernel32.dll" Alias _
      "OutputDebugStringA" (ByVal lpOutputString As String)
 
+    ' The strings go as plain pointers, so Nothing arrives as a null pointer.
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" _
-     (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As _
-     String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal _
+     (ByVal hwnd As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFile As _
+     String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, ByVal _
      nShowCmd As Integer) As Integer
 
 End Module
