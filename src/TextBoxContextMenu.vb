@@ -38,8 +38,8 @@ Public Class TextBoxContextMenu
         MenuItems(7).Enabled = (src.SelectedText <> src.Text)
         MenuItems(2).Enabled = (src.SelectionLength > 0)
         MenuItems(3).Enabled = (src.SelectionLength > 0)
-        ' Paste is on only when the clipboard holds string data.
-        MenuItems(4).Enabled = Clipboard.GetDataObject().GetDataPresent(GetType(System.String))
+        ' Paste is on only when the clipboard holds string data; an empty clipboard gives Nothing.
+        MenuItems(4).Enabled = Not Clipboard.GetDataObject() Is Nothing AndAlso Clipboard.GetDataObject().GetDataPresent(GetType(System.String))
         MenuItems(5).Enabled = (src.SelectionLength > 0)
     End Sub
 
@@ -81,11 +81,12 @@ Public Class TextBoxContextMenu
 
         Text = src.Text
         ' Cuts the selected characters out of the text starting at SelectionStart. Assigning Text
-        ' moves the caret, so it is put back at the start of the removed range.
+        ' moves the caret (and may keep a selection), so it is put back at the start of the
+        ' removed range with nothing selected.
         Text = Text.Remove(pos, TempS.Length)
         src.Text = Text
 
-        src.SelectionStart = pos
+        src.Select(pos, 0)
     End Sub
 
     Private Sub TextBox_SelectAll(ByVal sender As Object, ByVal e As EventArgs)
