@@ -285,7 +285,9 @@ Public Class frmMain
 
     Private Sub lvList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvList.DoubleClick
 
-        Edit()
+        ' Runs after the list has finished the click and let go of the mouse, so that the editor
+        ' gets the next clicks.
+        Me.BeginInvoke(New MethodInvoker(AddressOf Edit))
 
     End Sub
 
@@ -299,6 +301,8 @@ Public Class frmMain
 
         ' Buttons are told apart by their image index, not by button object. Changing a button's
         ' image changes its action. Separators carry no image index and match no case.
+        ' The toolbar lets go of the mouse first, so that an editor opened here gets the next clicks.
+        tbTools.Capture = False
         Select Case e.Button.ImageIndex
             Case 0 : mnuFNew_Click(sender, e)
             Case 1 : mnuFOpen_Click(sender, e)
