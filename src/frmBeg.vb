@@ -443,6 +443,7 @@ Public Class frmBeg
 		newText = Replace(newText, "{RADIO}", "~k~~VEHICLE_CHANGE_RADIO_STATION~", , , vbTextCompare)
 
 		newText = Replace(newText, vbCrLf, " ")
+		newText = Replace(newText, vbLf, " ")
 
 		EID = txtID.Text
 		EText = newText

@@ -49,7 +49,7 @@ Public Class frmProf
 
 	Private Sub CmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOk.Click
 		EID = txtID.Text
-		EText = Replace(txtText.Text, vbCrLf, " ")
+		EText = Replace(Replace(txtText.Text, vbCrLf, " "), vbLf, " ")
 
 		EDone = True
 

@@ -25,12 +25,15 @@ Public Class EditorTests
                                                ' The user colours "grau" green.
                                                Editor.rtfText.Select(Shown.Length - 4, 4)
                                                Raise(Editor.pbGreen, "OnClick", EventArgs.Empty)
+                                               ' A line break typed at the end becomes a space.
+                                               Editor.rtfText.Select(Shown.Length, 0)
+                                               Editor.rtfText.SelectedText = vbLf & "!"
                                                Editor.CmdOk.PerformClick()
                                            End Sub))
                    Assert.StartsWith("ACHTUNG!" & vbCrLf & vbCrLf & "Dieser Text enthält Variablen für Zahlen.", Texts.Single())
                    Assert.Equal("Rot {ZAHL} {HUPEN} grau", Shown)
                    Assert.Equal({Color.Red.ToArgb(), Color.Red.ToArgb(), Color.FromArgb(224, 224, 224).ToArgb()}, Colours)
-                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau", Row(Form, 0))
+                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
                    Assert.True(Form.Enabled)
 
                    ' Close leaves the row as it was.
@@ -39,7 +42,7 @@ Public Class EditorTests
                                                   CType(Box, frmBeg).rtfText.Text = "anders"
                                                   CType(Box, frmBeg).CmdClose.PerformClick()
                                               End Sub))
-                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau", Row(Form, 0))
+                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
                End Sub)
     End Sub
 
@@ -66,11 +69,11 @@ Public Class EditorTests
                                                   Assert.False(Form.Enabled)
                                                   Shown = Editor.txtID.Text & "|" & Editor.txtText.Text
                                                   Editor.txtID.Text = "NEWID"
-                                                  Editor.txtText.Text = "Zeile 1" & vbCrLf & "~g~Zeile 2"
+                                                  Editor.txtText.Text = "Zeile 1" & vbLf & "~g~Zeile 2" & vbCrLf & "3"
                                                   Editor.CmdOk.PerformClick()
                                               End Sub))
                    Assert.Equal("RAW|~r~Rot ~1~ ~k~~VEHICLE_HORN~", Shown)
-                   Assert.Equal("NEWID|Zeile 1 ~g~Zeile 2", Row(Form, 0))
+                   Assert.Equal("NEWID|Zeile 1 ~g~Zeile 2 3", Row(Form, 0))
                    Assert.True(Form.Enabled)
 
                    Answer(AddressOf Form.mnuEEdit.PerformClick,
@@ -78,7 +81,7 @@ Public Class EditorTests
                                                   CType(Box, frmProf).txtText.Text = "verworfen"
                                                   CType(Box, frmProf).CmdClose.PerformClick()
                                               End Sub))
-                   Assert.Equal("NEWID|Zeile 1 ~g~Zeile 2", Row(Form, 0))
+                   Assert.Equal("NEWID|Zeile 1 ~g~Zeile 2 3", Row(Form, 0))
 
                    Form.mnuMBeginner.PerformClick()
                    Dim Opened As Form = Nothing
