@@ -83,11 +83,9 @@ Module modProgram
         MainForm.Show()
 
         '*Program halten bis beenden des Programmes
-        Do While MainForm.Visible = True
-            ' A manual message loop takes the place of Application.Run. Hiding or closing the main
-            ' form ends the loop and with it the program.
-            System.Windows.Forms.Application.DoEvents()
-        Loop
+        ' Application.Run handles the messages, keyboard shortcuts included (a DoEvents loop skips
+        ' them under Mono), until the main form closes; that ends the program.
+        System.Windows.Forms.Application.Run(MainForm)
 
         '*Programm beenden
         End
