@@ -32,16 +32,13 @@ Public Class GraphicMenu
     ''' <summary>
     ''' Shows the mnemonic underlined, as a normal menu does.
     ''' </summary>
-    Private Function TextFormat() As StringFormat
-        TextFormat = New StringFormat
-        TextFormat.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
-        TextFormat.LineAlignment = StringAlignment.Center
-    End Function
+    Private ReadOnly TextFormat As New StringFormat With {.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show, _
+     .LineAlignment = StringAlignment.Center}
 
     Private Sub Item_MeasureItem(ByVal sender As Object, ByVal e As MeasureItemEventArgs)
         Dim Item As MenuItem = CType(sender, MenuItem)
         Dim Size As SizeF = e.Graphics.MeasureString(Item.Text, SystemInformation.MenuFont, _
-         New PointF(0, 0), TextFormat())
+         New PointF(0, 0), TextFormat)
 
         If TypeOf Item.Parent Is MainMenu Then
             e.ItemWidth = CInt(Size.Width) + 12
@@ -75,14 +72,14 @@ Public Class GraphicMenu
             Exit Sub
         Else
             Dim Icon As Rectangle = New Rectangle(Bounds.Left, Bounds.Top, IconWidth, Bounds.Height)
+            Dim Image As Image = CType(Icons(Item), Image)
             If Item.Checked Then
                 ' Radio items show a bullet, the others a check mark.
                 Dim Glyph As MenuGlyph = MenuGlyph.Checkmark
                 If Item.RadioCheck Then Glyph = MenuGlyph.Bullet
                 ControlPaint.DrawMenuGlyph(e.Graphics, Icon.Left + 4, Icon.Top + (Icon.Height - 16) \ 2, _
                  16, 16, Glyph)
-            ElseIf Not Icons(Item) Is Nothing Then
-                Dim Image As Image = CType(Icons(Item), Image)
+            ElseIf Not Image Is Nothing Then
                 e.Graphics.DrawImage(Image, Icon.Left + (IconWidth - Image.Width) \ 2, _
                  Icon.Top + (Icon.Height - Image.Height) \ 2, Image.Width, Image.Height)
             End If
@@ -92,7 +89,7 @@ Public Class GraphicMenu
 
         Dim Brush As Brush = SystemBrushes.MenuText
         If Selected Then Brush = SystemBrushes.HighlightText
-        e.Graphics.DrawString(Item.Text, e.Font, Brush, RectangleF.op_Implicit(Bounds), TextFormat())
+        e.Graphics.DrawString(Item.Text, e.Font, Brush, RectangleF.op_Implicit(Bounds), TextFormat)
     End Sub
 
 End Class
