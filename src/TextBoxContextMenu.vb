@@ -39,7 +39,8 @@ Public Class TextBoxContextMenu
         MenuItems(2).Enabled = (src.SelectionLength > 0)
         MenuItems(3).Enabled = (src.SelectionLength > 0)
         ' Paste is on only when the clipboard holds string data; an empty clipboard gives Nothing.
-        MenuItems(4).Enabled = Not Clipboard.GetDataObject() Is Nothing AndAlso Clipboard.GetDataObject().GetDataPresent(GetType(System.String))
+        Dim Data As IDataObject = Clipboard.GetDataObject()
+        MenuItems(4).Enabled = Not Data Is Nothing AndAlso Data.GetDataPresent(GetType(System.String))
         MenuItems(5).Enabled = (src.SelectionLength > 0)
     End Sub
 
