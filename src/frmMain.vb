@@ -152,11 +152,15 @@ Public Class frmMain
         OFile.FileName = ""
         OFile.ShowDialog()
         If Not (OFile.FileName = "") Then
-            ' The list is emptied before loading, whether or not the load then succeeds.
+            ' The list is emptied before loading, whether or not the load then succeeds. A failed
+            ' load also drops the old path, so Save cannot write the emptied list over that file.
             GXTReader.Close(lvList)
             If GXTReader.OpenFile(OFile.FileName, lvList) Then
                 SetCaption(Me, OFile.FileName)
                 FileName = OFile.FileName
+            Else
+                SetCaption(Me, "")
+                FileName = ""
             End If
         End If
 

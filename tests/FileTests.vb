@@ -49,7 +49,14 @@ Public Class FileTests
                    Dim Texts As List(Of String) = Answer(AddressOf Form.mnuFOpen.PerformClick, Bad, DialogResult.OK)
                    Assert.Equal("Diese Datei ist keine gültige GXT-Datei oder sie ist beschädigt!", Texts.Single())
                    Assert.Empty(Form.lvList.Items)
-                   Assert.Equal("GPad [" & Good & "]", Form.Text)
+                   ' The emptied list no longer belongs to the good file: Save asks for a name.
+                   Assert.Equal("GPad", Form.Text)
+                   Dim Asked As String = Nothing
+                   Answer(AddressOf Form.mnuFSave.PerformClick, New Action(Of Form)(Sub(Box)
+                                                                                       Asked = Box.Text
+                                                                                       Box.Close()
+                                                                                   End Sub))
+                   Assert.Equal("Datei speichern", Asked)
                End Sub)
     End Sub
 
