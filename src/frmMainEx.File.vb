@@ -132,6 +132,11 @@ Failed:
      ListView) As Boolean
         ErrorText = LoadLang(34, ErrorText)
 
+        If List.Items.Count = 0 Then
+            MsgBox(LoadLang(40, "In der Liste befinden sich keine Einträge!" _
+            ), MsgBoxStyle.Exclamation) : Return False
+        End If
+
         ' Yes renames the file to .bak and replaces an older backup. No deletes the file. Cancel
         ' stops before anything is written.
         If FileExist(FileName) = True Then
@@ -154,11 +159,6 @@ Failed:
             End If
         End If
 
-        If List.Items.Count = 0 Then
-            MsgBox(LoadLang(40, "In der Liste befinden sich keine Einträge!" _
-            ), MsgBoxStyle.Exclamation) : Return False
-        End If
-
         Dim Table As Header
         Dim Data As Header
         Table.Identification = "TKEY"
@@ -169,10 +169,9 @@ Failed:
         Dim Position As Integer
 
         For i As Integer = 0 To List.Items.Count - 1
-            ' Pads the name with null characters to 8. Names longer than 8 characters make the
-            ' count negative and fail.
-            TableReady(i).Name = List.Items(i).Text & New String _
-             (vbNullChar, 8 - Len(List.Items(i).Text))
+            ' Pads the name with null characters to 8, and cuts a longer one to its first 8.
+            TableReady(i).Name = Left(List.Items(i).Text & New String _
+             (vbNullChar, 8), 8)
             ' "Hi" becomes H,0,i,0,0,0: six bytes including the terminating pair.
             DataReady(i) = Umlaut2GXT(StringConvert(List.Items(i).SubItems(1) _
                 .Text))

@@ -87,16 +87,28 @@ Public Class FileTests
                    Assert.Equal("Speichervorgang abgebrochen!", Texts(1))
                    Assert.Equal(Second, IO.File.ReadAllBytes(Path))
                    Assert.Equal(First, IO.File.ReadAllBytes(Path & ".bak"))
+
+                   ' An ID longer than the 8 bytes of the layout is cut to them.
+                   Form.lvList.Items(0).Text = "NEUEZEILE"
+                   Answer(AddressOf Form.mnuFSave.PerformClick, DialogResult.No, DialogResult.OK)
+                   Main()
+                   Assert.True(GXTReader.OpenFile(Path, Form.lvList))
+                   Assert.Equal("NEUEZEIL", Rows(Form)(0))
                End Sub)
     End Sub
 
-    <Fact> Sub SavingAnEmptyListWritesNothing()
-        Dim Path As String = IO.Path.Combine(Folder, "empty.gxt")
+    <Fact> Sub SavingAnEmptyListWritesNothingAndLeavesTheFileAlone()
+        Dim Path As String = WriteGxt("empty.gxt", "KEEP", "bleibt")
+        Dim Before As Byte() = IO.File.ReadAllBytes(Path)
         Ui.Run(Sub()
                    Dim Form As frmMain = Main()
-                   Dim Texts As List(Of String) = Answer(AddressOf Form.mnuFSaveAs.PerformClick, Path, DialogResult.OK)
+                   Answer(AddressOf Form.mnuFOpen.PerformClick, Path)
+                   Form.lvList.Items(0).Selected = True
+                   Answer(AddressOf Form.mnuERemove.PerformClick, DialogResult.Yes)
+                   Dim Texts As List(Of String) = Answer(AddressOf Form.mnuFSave.PerformClick, DialogResult.OK)
                    Assert.Equal("In der Liste befinden sich keine Einträge!", Texts.Single())
-                   Assert.False(IO.File.Exists(Path))
+                   Assert.Equal(Before, IO.File.ReadAllBytes(Path))
+                   Assert.False(IO.File.Exists(Path & ".bak"))
                End Sub)
     End Sub
 
