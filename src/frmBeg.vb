@@ -104,8 +104,9 @@ Public Class frmBeg
 		' gives tText "Hi". At z=1 the colour is red and oldPos becomes 5, and at z=2 'i' stays
 		' red.
 		For z = 1 To Len(tText)
-			If Mid(mText, oldPos, 1) = "~" Then
-				' An unrecognised code yields Nothing, which is Color.Empty.
+			' Only the colour codes removed from tText above are skipped. Any other code, such as
+			' "~n~", is visible text there and is walked as such.
+			If Mid(mText, oldPos, 3) Like "~[wybphgr]~" Then
 				oldColor = String2Color(Mid(mText, oldPos, 3))
 				oldPos = oldPos + 4
 			Else

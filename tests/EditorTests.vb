@@ -9,7 +9,7 @@ Public Class EditorTests
 
     <Fact> Sub BeginnerEditorShowsColouredTagsAndOkGivesTheStoredForm()
         Ui.Run(Sub()
-                   Dim Form As frmMain = Main("COLOR", "~r~Rot ~1~ ~K~~vehicle_horn~ ~w~grau")
+                   Dim Form As frmMain = Main("COLOR", "~r~Rot~n~ ~1~ ~K~~vehicle_horn~ ~w~grau")
                    Form.lvList.Items(0).Selected = True
                    Dim Shown As String = Nothing
                    Dim Colours As New List(Of Integer)
@@ -31,9 +31,9 @@ Public Class EditorTests
                                                Editor.CmdOk.PerformClick()
                                            End Sub))
                    Assert.StartsWith("ACHTUNG!" & vbCrLf & vbCrLf & "Dieser Text enthält Variablen für Zahlen.", Texts.Single())
-                   Assert.Equal("Rot {ZAHL} {HUPEN} grau", Shown)
+                   Assert.Equal("Rot~n~ {ZAHL} {HUPEN} grau", Shown)
                    Assert.Equal({Color.Red.ToArgb(), Color.Red.ToArgb(), Color.FromArgb(224, 224, 224).ToArgb()}, Colours)
-                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
+                   Assert.Equal("COLOR|~r~Rot~n~ ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
                    Assert.True(Form.Enabled)
 
                    ' Close leaves the row as it was.
@@ -42,7 +42,7 @@ Public Class EditorTests
                                                   CType(Box, frmBeg).rtfText.Text = "anders"
                                                   CType(Box, frmBeg).CmdClose.PerformClick()
                                               End Sub))
-                   Assert.Equal("COLOR|~r~Rot ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
+                   Assert.Equal("COLOR|~r~Rot~n~ ~1~ ~k~~VEHICLE_HORN~ ~g~grau !", Row(Form, 0))
                End Sub)
     End Sub
 
