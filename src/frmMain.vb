@@ -252,6 +252,8 @@ Public Class frmMain
         If (lvList.SelectedItems.Count <> 1) Then
             MsgBox(LoadLang(65, "Bitte wählen Sie (nur) einen Eintrag aus!"), MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly, Nothing)
         Else
+            ' The row is kept, so the edit goes back to it even if the selection changes meanwhile.
+            Dim Item As System.Windows.Forms.ListViewItem = lvList.SelectedItems(0)
             If mnuMProfessional.Checked Then
                 Dim newEdit As New frmProf()
                 newEdit.EID = lvList.SelectedItems(0).Text
@@ -266,8 +268,8 @@ Public Class frmMain
                 ' The row is written back only if the editor set EDone. Otherwise the edit counts
                 ' as cancelled.
                 If newEdit.EDone = True Then
-                    lvList.SelectedItems(0).Text = newEdit.EID
-                    lvList.SelectedItems(0).SubItems(1).Text = newEdit.EText
+                    Item.Text = newEdit.EID
+                    Item.SubItems(1).Text = newEdit.EText
                 End If
             Else
                 Dim newEdit As New frmBeg()
@@ -279,8 +281,8 @@ Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                 End While
                 If newEdit.EDone = True Then
-                    lvList.SelectedItems(0).Text = newEdit.EID
-                    lvList.SelectedItems(0).SubItems(1).Text = newEdit.EText
+                    Item.Text = newEdit.EID
+                    Item.SubItems(1).Text = newEdit.EText
                 End If
             End If
         End If

@@ -46,7 +46,7 @@ Public Class EditorTests
                End Sub)
     End Sub
 
-    <Fact> Sub EditNeedsExactlyOneSelectedRow()
+    <Fact> Sub EditNeedsExactlyOneSelectedRowAndWritesBackToIt()
         Ui.Run(Sub()
                    Dim Form As frmMain = Main("A", "a", "B", "b")
                    Dim Message As String = "Bitte wählen Sie (nur) einen Eintrag aus!"
@@ -54,6 +54,19 @@ Public Class EditorTests
                    Form.lvList.Items(0).Selected = True
                    Form.lvList.Items(1).Selected = True
                    Assert.Equal(Message, Answer(AddressOf Form.mnuEEdit.PerformClick, DialogResult.OK).Single())
+
+                   ' Ok writes to the row that was edited, though Search selected another meanwhile.
+                   Form.lvList.Items(1).Selected = False
+                   Form.mnuESearch.PerformClick()
+                   Dim Search As frmSearch = Form.OwnedForms.OfType(Of frmSearch).Single()
+                   Search.txtSearch.Text = "b"
+                   Answer(AddressOf Form.mnuEEdit.PerformClick, New Action(Of Form)(Sub(Box)
+                                                                                        Search.CmdSearch.PerformClick()
+                                                                                        CType(Box, frmBeg).txtID.Text = "NEU"
+                                                                                        CType(Box, frmBeg).CmdOk.PerformClick()
+                                                                                    End Sub))
+                   Assert.Equal({"NEU|a", "B|b"}, {Row(Form, 0), Row(Form, 1)})
+                   Search.Close()
                End Sub)
     End Sub
 
