@@ -193,7 +193,7 @@ Partial Class frmMain
         'mnuERemove
         '
         Me.mnuERemove.Index = 1
-        Me.mnuERemove.Shortcut = System.Windows.Forms.Shortcut.CtrlN
+        Me.mnuERemove.Shortcut = System.Windows.Forms.Shortcut.Del
         Me.mnuERemove.ShowShortcut = False
         Me.mnuERemove.Text = "E&ntfernen"
         '

@@ -67,28 +67,32 @@ Public Class clsLanguage
         Dim ID As Integer = FreeFile()
         FileOpen(ID, AppPath() & FileName, OpenMode.Binary, OpenAccess.Read, _
          OpenShare.Default)
-        ' Space(3) sizes the string so that FileGet reads exactly three bytes.
-        Header.Identification = Space(3)
-        FileGet(ID, Header.Identification)
-        VB6ReadString(ID, Header.Language)
-        VB6ReadString(ID, Header.Author)
-        VB6ReadString(ID, Header.EMail)
-        VB6ReadString(ID, Header.Cypher)
-        FileGet(ID, Header.Lower)
-        FileGet(ID, Header.Upper)
-        ' With a wrong id, Node keeps its previous content.
-        If Header.Identification = "LNG" Then
-            ' IDs Lower..Upper map to indexes 0..Upper-Lower; with Lower=10 and Upper=50 there are
-            ' 41 entries, and ID 13 is Node(3).
-            ReDim Node(Header.Upper - Header.Lower) ' Anzahl der Eigenschaften
-            ' The key from the header is itself XOR-decoded before it is applied to each entry.
-            Dim CypherText As String = Encode(Header.Cypher)
-            For i As Long = LBound(Node) To UBound(Node)
-                VB6ReadString(ID, Node(i))
-                Node(i) = Encrypt(Node(i), CypherText)
-            Next
-        End If
-        FileClose(ID)
+        ' A file cut short throws on the read past its end; Finally still closes it.
+        Try
+            ' Space(3) sizes the string so that FileGet reads exactly three bytes.
+            Header.Identification = Space(3)
+            FileGet(ID, Header.Identification)
+            VB6ReadString(ID, Header.Language)
+            VB6ReadString(ID, Header.Author)
+            VB6ReadString(ID, Header.EMail)
+            VB6ReadString(ID, Header.Cypher)
+            FileGet(ID, Header.Lower)
+            FileGet(ID, Header.Upper)
+            ' With a wrong id, Node keeps its previous content.
+            If Header.Identification = "LNG" Then
+                ' IDs Lower..Upper map to indexes 0..Upper-Lower; with Lower=10 and Upper=50 there are
+                ' 41 entries, and ID 13 is Node(3).
+                ReDim Node(Header.Upper - Header.Lower) ' Anzahl der Eigenschaften
+                ' The key from the header is itself XOR-decoded before it is applied to each entry.
+                Dim CypherText As String = Encode(Header.Cypher)
+                For i As Long = LBound(Node) To UBound(Node)
+                    VB6ReadString(ID, Node(i))
+                    Node(i) = Encrypt(Node(i), CypherText)
+                Next
+            End If
+        Finally
+            FileClose(ID)
+        End Try
     End Function
 
     Private Function AppPath() As String

@@ -68,9 +68,10 @@ Module modFunctions
                              ByVal Text As String) As String
         '* Füge den inhalt der Language Datei ein!
         If LangLoader.IsLoaded Then
-            ' The language file is used only once it is loaded. Otherwise the passed default text
-            ' is returned.
+            ' The language file is used only once it is loaded. Otherwise, or where it holds no
+            ' text for the ID, the passed default text is returned.
             LoadLang = LangLoader.GetString(ID)
+            If LoadLang Is Nothing Then LoadLang = Text
         Else
             LoadLang = Text
         End If
