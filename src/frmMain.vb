@@ -256,8 +256,8 @@ Public Class frmMain
             Dim Item As System.Windows.Forms.ListViewItem = lvList.SelectedItems(0)
             If mnuMProfessional.Checked Then
                 Dim newEdit As New frmProf()
-                newEdit.EID = lvList.SelectedItems(0).Text
-                newEdit.EText = lvList.SelectedItems(0).SubItems(1).Text
+                newEdit.EID = Item.Text
+                newEdit.EText = Item.SubItems(1).Text
                 Me.AddOwnedForm(newEdit)
                 newEdit.Show()
                 ' The editor is modeless, so this loop keeps messages flowing until it hides
@@ -273,8 +273,8 @@ Public Class frmMain
                 End If
             Else
                 Dim newEdit As New frmBeg()
-                newEdit.EID = lvList.SelectedItems(0).Text
-                newEdit.EText = lvList.SelectedItems(0).SubItems(1).Text
+                newEdit.EID = Item.Text
+                newEdit.EText = Item.SubItems(1).Text
                 Me.AddOwnedForm(newEdit)
                 newEdit.Show()
                 While (newEdit.Visible)
