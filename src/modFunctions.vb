@@ -7,17 +7,17 @@ Module modFunctions
 
     '* Bestimmt den Ordnerpfad der Session
     Public Function AppPath() As String
-        Dim Drive1 As String
-        Dim pos As Long
+        Dim Pfad As String
+        Dim pos As Integer
 
         '** Pfad ermitteln
-        Drive1 = System.Reflection.Assembly.GetExecutingAssembly.Location()
+        Pfad = System.Reflection.Assembly.GetExecutingAssembly.Location()
 
         '** Datainame hinterschneiden
-        pos = InStrRev(Drive1, "\")
+        pos = InStrRev(Pfad, "\")
         ' Keeps the trailing backslash: "C:\Apps\GPad.exe" gives "C:\Apps\". A path without a
         ' backslash gives "".
-        AppPath = Left(Drive1, CInt(pos))
+        AppPath = Left(Pfad, pos)
 
     End Function
 
