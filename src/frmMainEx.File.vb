@@ -210,9 +210,7 @@ Failed:
         FilePut(ID, Data.Size)
 
         For i As Integer = 0 To UBound(DataReady)
-            Dim Temp As String = Space(Len(DataReady(i)))
-            Temp = DataReady(i)
-            FilePut(ID, Temp)
+            FilePut(ID, DataReady(i))
 
             If i Mod 10 Then
                 MainForm.sbStatus.Text = LoadLang(35, "Arbeite: ") & (50 / _

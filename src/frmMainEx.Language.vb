@@ -151,11 +151,11 @@ Failed:
      ByVal PassWord As String) As String
         ' The index cycles 1..L because CInt(True) is -1; with L=3, i=1,2,3,4 uses characters
         ' 1,2,3,1. XOR is its own inverse, so this decrypts as well. PassWord must not be empty.
-        Dim Temp As String
+        Dim Temp As Integer
         Dim L As Integer = Len(PassWord)
         For i As Integer = 1 To Len(Secret)
             Temp = Asc(Mid$(PassWord, i Mod L - L * CInt(i Mod L = 0), 1))
-            Encrypt = Encrypt & Chr(Asc(Mid$(Secret, i, 1)) Xor CLng(Temp))
+            Encrypt = Encrypt & Chr(Asc(Mid$(Secret, i, 1)) Xor Temp)
             If i Mod 1000 = 0 Then Application.DoEvents()
         Next
     End Function
