@@ -89,7 +89,7 @@ Public Class GraphicMenu
 
         Dim Brush As Brush = SystemBrushes.MenuText
         If Selected Then Brush = SystemBrushes.HighlightText
-        e.Graphics.DrawString(Item.Text, e.Font, Brush, RectangleF.op_Implicit(Bounds), TextFormat)
+        e.Graphics.DrawString(Item.Text, e.Font, Brush, Bounds, TextFormat)
     End Sub
 
 End Class
