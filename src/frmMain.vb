@@ -17,7 +17,7 @@ Public Class frmMain
 		InitializeComponent()
 	End Sub
 
-#Region " Private Constants "
+#Region " Private Variables "
 	''' <summary>
 	''' Path of the current file. Empty means the list has no file yet, so Save falls through to
 	''' Save As.
@@ -324,14 +324,14 @@ Public Class frmMain
 
     Private Sub lvList_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvList.ColumnClick
 
-        ' Sorting belongs to the whole ListView, not to the clicked column. Each click toggles the
+        ' Sorting belongs to the whole list, whichever column is clicked. Each click toggles the
         ' direction and re-sorts the rows by item text.
-        If (lvList.Columns(e.Column).ListView.Sorting = System.Windows.Forms.SortOrder.Ascending) Then
-            lvList.Columns(e.Column).ListView.Sorting = System.Windows.Forms.SortOrder.Descending
+        If (lvList.Sorting = System.Windows.Forms.SortOrder.Ascending) Then
+            lvList.Sorting = System.Windows.Forms.SortOrder.Descending
         Else
-            lvList.Columns(e.Column).ListView.Sorting = System.Windows.Forms.SortOrder.Ascending
+            lvList.Sorting = System.Windows.Forms.SortOrder.Ascending
         End If
-        lvList.Columns(e.Column).ListView.Sort()
+        lvList.Sort()
 
     End Sub
 
