@@ -18,8 +18,8 @@ Public Class frmBeg
 	''' Counts of "{" and "}" from the last restyle. TextChanged rescans for underlines only when
 	''' one of them changes.
 	''' </summary>
-	Dim syntaxNum As Integer
-	Dim syntaxChar As Integer
+	Dim syntaxOpen As Integer
+	Dim syntaxClose As Integer
 
 #Region " Windows Form Designer generated code "
 
@@ -338,8 +338,8 @@ Public Class frmBeg
 	Private Sub rtfText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rtfText.TextChanged
 		On Error Resume Next
 
-		Dim newNum As Integer
-		Dim newChar As Integer
+		Dim newOpen As Integer
+		Dim newClose As Integer
 
 		Dim i As Integer
 		Dim z As Integer
@@ -349,12 +349,12 @@ Public Class frmBeg
 
 		' UBound of the split gives the delimiter count. "a{b}c" splits into 2 parts, so the count
 		' is 1.
-		newNum = UBound(rtfText.Text.Split("{"c))
-		newChar = UBound(rtfText.Text.Split("}"c))
+		newOpen = UBound(rtfText.Text.Split("{"c))
+		newClose = UBound(rtfText.Text.Split("}"c))
 
-		If newNum <> syntaxNum Or newChar <> syntaxChar Then
-			syntaxNum = newNum
-			syntaxChar = newChar
+		If newOpen <> syntaxOpen Or newClose <> syntaxClose Then
+			syntaxOpen = newOpen
+			syntaxClose = newClose
 
 			pos = rtfText.SelectionStart
 

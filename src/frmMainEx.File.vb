@@ -80,13 +80,13 @@ Public Class clsFileReader
                 Seek(ID, 16 + Table.Size + Node(i).Position + 1)
                 Dim Temp As String = ""
 
-                Dim A As String
+                Dim Pair As String
                 ' Each pass appends exactly one byte pair, so the test only matches a whole zero
                 ' pair or the end of the file.
                 Do
-                    A = Space(2)
-                    FileGet(ID, A)
-                    Temp = Temp & A
+                    Pair = Space(2)
+                    FileGet(ID, Pair)
+                    Temp = Temp & Pair
                 Loop While Right(Temp, 2) <> vbNullChar & vbNullChar _
                  AndAlso Seek(ID) <= LOF(ID)
 
