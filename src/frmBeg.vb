@@ -342,7 +342,6 @@ Public Class frmBeg
 		Dim newClose As Integer
 
 		Dim i As Integer
-		Dim z As Integer
 
 		Dim startPos As Integer
 		Dim pos As Integer
