@@ -95,13 +95,6 @@ Public Class clsLanguage
         End Try
     End Function
 
-    Private Function AppPath() As String
-        Dim Pfad As String = System.Reflection.Assembly.GetExecutingAssembly _
-         .Location
-        Dim Position As Integer = InStrRev(Pfad, "\")
-        AppPath = Left(Pfad, Position)
-    End Function
-
     Private Function ReadXML(ByVal FileName As String, _
      ByVal ParamArray Path As String()) As String
         On Error GoTo Failed
